@@ -180,6 +180,7 @@ Namespace NET.MegaGrid
         Private sortDirection As Integer = 1
         Private quiet As Boolean
         Private movePending As Boolean
+        Private pressedHeader As Integer = -1
         Private popupMenuValue As ContextMenuStrip
         Private popupTarget As ShowPopupEventArgs
         Private ReadOnly toolbar As New ToolStrip With {.GripStyle = ToolStripGripStyle.Hidden}
@@ -282,7 +283,7 @@ Namespace NET.MegaGrid
 
             Dim v As New DataGridView With {.BorderStyle = BorderStyle.None, .Margin = Padding.Empty,
                 .ReadOnly = [ReadOnly], .AllowUserToAddRows = Not [ReadOnly], .AllowUserToDeleteRows = Not [ReadOnly], .AllowUserToResizeRows = False,
-                .AllowUserToOrderColumns = MoveColumns, .AllowUserToResizeColumns = ResizeColumns, .MultiSelect = SelectMultiCells,
+                .AllowUserToResizeColumns = ResizeColumns, .MultiSelect = SelectMultiCells,
                 .RowHeadersVisible = Not [ReadOnly], .SelectionMode = If(SelectRow, DataGridViewSelectionMode.FullRowSelect,
                     If([ReadOnly], DataGridViewSelectionMode.CellSelect, DataGridViewSelectionMode.RowHeaderSelect)),
                 .ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.DisableResizing, .ColumnHeadersHeight = HeaderHeight,
@@ -319,6 +320,10 @@ Namespace NET.MegaGrid
                                              End If
                                          End Sub
             AddHandler v.CellMouseClick, Sub(s, e) CellClicked(g, e)
+            AddHandler v.MouseDown, Sub(s, e)
+                                        Dim hit = v.HitTest(e.X, e.Y)
+                                        pressedHeader = If(hit.Type = DataGridViewHitTestType.ColumnHeader, hit.ColumnIndex, -1)
+                                    End Sub
             AddHandler v.ColumnHeaderMouseClick, Sub(s, e) HeaderClicked(g, e.ColumnIndex)
             AddHandler v.ColumnWidthChanged, Sub(s, e)
                                                  If Not quiet Then RaiseEvent MGResizeColumn(Me, New ResizeColumnEventArgs With {.LeftColumnIndex = e.Column.Index - checkOffset, .RightColumnIndex = -1})
@@ -384,7 +389,7 @@ Namespace NET.MegaGrid
                 For Each r As DataGridViewRow In v.Rows
                     h += r.Height
                 Next
-                If v.Columns.GetColumnsWidth(DataGridViewElementStates.Visible) > width Then h += SystemInformation.HorizontalScrollBarHeight
+                If v.Columns.Cast(Of DataGridViewColumn)().Sum(Function(c) c.Width) + If(v.RowHeadersVisible, v.RowHeadersWidth, 0) > width Then h += SystemInformation.HorizontalScrollBarHeight
                 v.Height = Math.Min(h, Math.Max(body.ClientSize.Height \ subGrids.Count - g.Bar.Height, 3 * RowHeight))
             Next
         End Sub
@@ -558,7 +563,7 @@ Namespace NET.MegaGrid
             Next
         End Sub
 
-        ''' <summary>The check column's header checks or clears every row; another header sorts by its column.</summary>
+        ''' <summary>The check column's header checks or clears every row; another header sorts by its column, or takes a header dragged onto it.</summary>
         Private Sub HeaderClicked(g As SubGrid, columnIndex As Integer)
             If columnIndex < checkOffset Then
                 Dim value = subGrids.Any(Function(s) CheckedRows(subGrids.IndexOf(s)).Count < DataRows(s.View))
@@ -567,6 +572,12 @@ Namespace NET.MegaGrid
                     SetChecks(s, value)
                 Next
                 RaiseEvent MGClickCheckBox(Me, New CheckBoxEventArgs With {.SectionIndex = -1, .CurrRowIndex = -1, .NewValue = value})
+                Return
+            End If
+            If pressedHeader >= checkOffset AndAlso pressedHeader <> columnIndex Then
+                ' A header dragged onto another one takes its place, when columns may move.
+                If MoveColumns Then g.View.Columns(pressedHeader).DisplayIndex = g.View.Columns(columnIndex).DisplayIndex
+                g.View.Invalidate()
                 Return
             End If
             Dim j = columnIndex - checkOffset

@@ -47,3 +47,49 @@ Public Module UI
         Return v.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) Convert.ToString(r.Cells(j).Value)).ToArray()
     End Function
 End Module
+
+''' <summary>The user's mouse and keys on a control, sent through the control's own handlers.</summary>
+Public Module Mouse
+    Private Sub Raise(target As Control, name As String, args As EventArgs)
+        target.GetType().GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, Nothing, {args.GetType()}, Nothing).Invoke(target, {args})
+    End Sub
+
+    ''' <summary>Presses and releases a mouse button at a point of the control, as the window system tells it.</summary>
+    Public Sub ClickAt(target As Control, p As Drawing.Point, Optional button As MouseButtons = MouseButtons.Left)
+        Dim down = If(button = MouseButtons.Right, &H204, &H201)
+        Dim position = New IntPtr((p.Y << 16) Or (p.X And &HFFFF))
+        For Each msg In {down, down + 1}
+            Dim m = Message.Create(target.Handle, msg, New IntPtr(If(msg = down, If(button = MouseButtons.Right, 2, 1), 0)), position)
+            target.GetType().GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(target, {m})
+        Next
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Clicks a cell; row -1 is the column's header.</summary>
+    Public Sub ClickCell(v As DataGridView, row As Integer, column As Integer, Optional button As MouseButtons = MouseButtons.Left)
+        Dim r = v.GetCellDisplayRectangle(column, row, False)
+        ClickAt(v, New Drawing.Point(r.X + r.Width \ 2, r.Y + r.Height \ 2), button)
+    End Sub
+
+    ''' <summary>Chooses an item of a shown popup menu, as the menu does for a click on it.</summary>
+    Public Sub ChooseItem(menu As ContextMenuStrip, text As String)
+        Raise(menu, "OnItemClicked", New ToolStripItemClickedEventArgs(menu.Items.Cast(Of ToolStripItem)().First(Function(i) i.Text = text)))
+    End Sub
+
+    ''' <summary>Runs an action that shows a message box, closes the box, and gives back its text.</summary>
+    Public Function MessageOf(action As Action) As String
+        Dim text As String = Nothing
+        Using t As New Timer With {.Interval = 100}
+            AddHandler t.Tick, Sub()
+                                   Dim box = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
+                                   If box Is Nothing Then Return
+                                   t.Stop()
+                                   text = CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(box))
+                                   box.Close()
+                               End Sub
+            t.Start()
+            action()
+        End Using
+        Return text
+    End Function
+End Module

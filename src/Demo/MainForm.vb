@@ -315,21 +315,21 @@ Partial Public Class MainForm
 		PopulateData()
 	End Sub
 
-    Private Sub MegaGrid_MGChangeGrid(ByVal s As Object, ByVal e As NET.MegaGrid.EArgs.ChangeGridEventArgs)
+    Private Sub MegaGrid_MGChangeGrid(ByVal s As Object, ByVal e As NET.MegaGrid.EArgs.ChangeGridEventArgs) Handles MegaGrid.MGChangeGrid
         Dim infoStr As String = ""
 
         infoStr = "Switch to grid with index " + Convert.ToString(e.CurrGridIndex)
 
         txtEventInfo.Text = infoStr
     End Sub
-    Private Sub MegaGrid_MGChangeSearchMatch(ByVal s As Object, ByVal e As NET.MegaGrid.EArgs.ChangeSearchMatchEventArgs)
+    Private Sub MegaGrid_MGChangeSearchMatch(ByVal s As Object, ByVal e As NET.MegaGrid.EArgs.ChangeSearchMatchEventArgs) Handles MegaGrid.MGChangeSearchMatch
         Dim infoStr As String = ""
 
         infoStr = "Switch to search match with index " + Convert.ToString(e.CurrMatchIndex)
 
         txtEventInfo.Text = infoStr
     End Sub
-    Private Sub MegaGrid_MGClickCheckBox(ByVal s As Object, ByVal e As NET.MegaGrid.CheckBoxEventArgs)
+    Private Sub MegaGrid_MGClickCheckBox(ByVal s As Object, ByVal e As NET.MegaGrid.CheckBoxEventArgs) Handles MegaGrid.MGClickCheckBox
         Dim infoStr As String = ""
 
         If e.SectionIndex = -1 AndAlso e.CurrRowIndex = -1 Then
@@ -360,10 +360,11 @@ Partial Public Class MainForm
             End If
 
         End If
+        txtEventInfo.Text = infoStr
 
 
     End Sub
-    Private Sub MegaGrid_MGClickIcon(ByVal s As Object, ByVal e As NET.MegaGrid.EArgs.ClickIconEventArgs)
+    Private Sub MegaGrid_MGClickIcon(ByVal s As Object, ByVal e As NET.MegaGrid.EArgs.ClickIconEventArgs) Handles MegaGrid.MGClickIcon
         Dim infoStr As String = ""
 
         infoStr = "Icon with index " + Convert.ToString(e.IconFlag) + " was clicked."
@@ -371,7 +372,7 @@ Partial Public Class MainForm
         txtEventInfo.Text = infoStr
     End Sub
 
-    Private Sub MegaGrid_MGClickLink(ByVal s As Object, ByVal e As NET.MegaGrid.ClickLinkEventArgs)
+    Private Sub MegaGrid_MGClickLink(ByVal s As Object, ByVal e As NET.MegaGrid.ClickLinkEventArgs) Handles MegaGrid.MGClickLink
         Dim infoStr As String = "Click " & e.LinkStr & " at "
         If e.SectionIndex >= 0 Then
             infoStr = infoStr + " section " + Convert.ToString(e.SectionIndex) + " - "
@@ -384,7 +385,7 @@ Partial Public Class MainForm
         End If
         txtEventInfo.Text = infoStr
     End Sub
-    Private Sub MegaGrid_MGClickSectionNode(ByVal s As Object, ByVal e As NET.MegaGrid.NodeEventArgs)
+    Private Sub MegaGrid_MGClickSectionNode(ByVal s As Object, ByVal e As NET.MegaGrid.NodeEventArgs) Handles MegaGrid.MGClickSectionNode
         Dim infoStr As String = ""
 
         If e.SectionIndex >= 0 Then
@@ -402,7 +403,7 @@ Partial Public Class MainForm
         End If
         txtEventInfo.Text = infoStr
     End Sub
-    Private Sub MegaGrid_MGCompareRows(ByVal s As Object, ByVal e As NET.MegaGrid.CompareRowsEventArgs)
+    Private Sub MegaGrid_MGCompareRows(ByVal s As Object, ByVal e As NET.MegaGrid.CompareRowsEventArgs) Handles MegaGrid.MGCompareRows
 
 
         ' Equal strings give 1, so Result is only ever -1 or 1.
@@ -414,14 +415,14 @@ Partial Public Class MainForm
         e.Done = True
 
     End Sub
-    Private Sub MegaGrid_MGExpandGrid(ByVal s As Object, ByVal e As NET.MegaGrid.EArgs.ExpandGridEventArgs)
+    Private Sub MegaGrid_MGExpandGrid(ByVal s As Object, ByVal e As NET.MegaGrid.EArgs.ExpandGridEventArgs) Handles MegaGrid.MGExpandGrid
         Dim infoStr As String = ""
 
         infoStr = "Grid with title " & e.GridTitle & " and index " & Convert.ToString(e.GridIndex) & " was expanded"
 
         txtEventInfo.Text = infoStr
     End Sub
-    Private Sub MegaGrid_MGMoveColumn(ByVal s As Object, ByVal e As NET.MegaGrid.MoveColumnEventArgs)
+    Private Sub MegaGrid_MGMoveColumn(ByVal s As Object, ByVal e As NET.MegaGrid.MoveColumnEventArgs) Handles MegaGrid.MGMoveColumn
         Dim infoStr As String = ""
 
         If e.SrcStartColumnIndex <> e.SrcEndColumnIndex Then
@@ -432,7 +433,7 @@ Partial Public Class MainForm
 
         txtEventInfo.Text = infoStr
     End Sub
-    Private Sub MegaGrid_MGResizeColumn(ByVal s As Object, ByVal e As NET.MegaGrid.ResizeColumnEventArgs)
+    Private Sub MegaGrid_MGResizeColumn(ByVal s As Object, ByVal e As NET.MegaGrid.ResizeColumnEventArgs) Handles MegaGrid.MGResizeColumn
         Dim infoStr As String = ""
 
         If e.RightColumnIndex = -1 Then
@@ -443,7 +444,7 @@ Partial Public Class MainForm
 
         txtEventInfo.Text = infoStr
     End Sub
-    Private Sub MegaGrid_MGSelectCell(ByVal s As Object, ByVal e As NET.MegaGrid.SelectCellEventArgs)
+    Private Sub MegaGrid_MGSelectCell(ByVal s As Object, ByVal e As NET.MegaGrid.SelectCellEventArgs) Handles MegaGrid.MGSelectCell
         Dim infoStr As String = "Select cell at"
         If e.SectionIndex >= 0 Then
             infoStr = infoStr + " section " + Convert.ToString(e.SectionIndex) + " - "
@@ -456,7 +457,7 @@ Partial Public Class MainForm
         End If
         txtEventInfo.Text = infoStr
     End Sub
-    Private Sub MegaGrid_MGSearchSummary(ByVal s As Object, ByVal e As NET.MegaGrid.EArgs.SearchSummaryEventArgs)
+    Private Sub MegaGrid_MGSearchSummary(ByVal s As Object, ByVal e As NET.MegaGrid.EArgs.SearchSummaryEventArgs) Handles MegaGrid.MGSearchSummary
         Dim infoStr As String = ""
 
         infoStr = "Total Matches: " + Convert.ToString(e.TotalMatches)
@@ -500,9 +501,9 @@ Partial Public Class MainForm
                     sInfo = sInfo & "Row " & Convert.ToString(nRowIndex) & vbCr & vbLf
                 End If
             ElseIf nSectionIndex >= 0 Then
-                sInfo = sInfo & "Section " & Convert.ToString(nSectionIndex) & " - Row " & Convert.ToString(nRowIndex) & " - Column " & Convert.ToString(cellBKColor) & vbCr & vbLf
+                sInfo = sInfo & "Section " & Convert.ToString(nSectionIndex) & " - Row " & Convert.ToString(nRowIndex) & " - Column " & Convert.ToString(nColumnIndex) & vbCr & vbLf
             Else
-                sInfo = sInfo & "Row " & Convert.ToString(nRowIndex) & " - Column " & Convert.ToString(cellBKColor) & vbCr & vbLf
+                sInfo = sInfo & "Row " & Convert.ToString(nRowIndex) & " - Column " & Convert.ToString(nColumnIndex) & vbCr & vbLf
             End If
         Next
         ' When nothing is selected, the box shows "No Data" instead of an empty text.
@@ -596,7 +597,7 @@ Partial Public Class MainForm
     Private rowsArr As New ArrayList()
     Private MaxTag As Integer
 
-    Private Sub MegaGrid_MGRightClickMouse(ByVal s As Object, ByVal e As ShowPopupEventArgs)
+    Private Sub MegaGrid_MGRightClickMouse(ByVal s As Object, ByVal e As ShowPopupEventArgs) Handles MegaGrid.MGRightClickMouse
         Dim gridIndex As Integer = e.GridIndex
         Dim sectionIndex As Integer = e.SectionIndex
         Dim rowIndex As Integer = e.RowIndex
@@ -605,7 +606,7 @@ Partial Public Class MainForm
         cmsPopup.Items(2).Enabled = True
     End Sub
 
-    Private Sub MegaGrid_MGClickPopupMenuItem(ByVal s As Object, ByVal e As PopupMenuItemClickedEventArgs)
+    Private Sub MegaGrid_MGClickPopupMenuItem(ByVal s As Object, ByVal e As PopupMenuItemClickedEventArgs) Handles MegaGrid.MGClickPopupMenuItem
         Dim gridIndex As Integer = e.GridIndex
         Dim sectionIndex As Integer = e.SectionIndex
         Dim rowIndex As Integer = e.RowIndex
