@@ -184,7 +184,7 @@ Namespace NET.MegaGrid
         Private popupMenuValue As ContextMenuStrip
         Private popupTarget As ShowPopupEventArgs
         Private ReadOnly toolbar As New ToolStrip With {.GripStyle = ToolStripGripStyle.Hidden}
-        Private ReadOnly searchBox As New ToolStripTextBox With {.BorderStyle = BorderStyle.FixedSingle}
+        Private ReadOnly searchBox As New TextBox With {.MinimumSize = New Size(120, 0)}
         Private ReadOnly icons As New List(Of ToolStripButton)
         Private ReadOnly updateButton As ToolStripButton
         Private ReadOnly cancelButton As ToolStripButton
@@ -198,7 +198,7 @@ Namespace NET.MegaGrid
             Controls.Add(body)
             AddHandler body.Resize, Sub() FitAll()
             toolbar.Items.Add(New ToolStripLabel("Search"))
-            toolbar.Items.Add(searchBox)
+            toolbar.Items.Add(New ToolStripControlHost(searchBox))
             AddHandler searchBox.KeyDown, Sub(s, e)
                                               If e.KeyCode = Keys.Enter Then Search(searchBox.Text)
                                           End Sub

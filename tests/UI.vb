@@ -19,7 +19,7 @@ Public Module UI
         Return form
     End Function
 
-    Private Iterator Function Descendants(c As Control) As IEnumerable(Of Control)
+    Public Iterator Function Descendants(c As Control) As IEnumerable(Of Control)
         For Each child As Control In c.Controls
             Yield child
             For Each d In Descendants(child)
@@ -92,4 +92,15 @@ Public Module Mouse
         End Using
         Return text
     End Function
+End Module
+
+Public Module Keyboard
+    ''' <summary>Presses and releases a key on the focused control, as the window system tells it.</summary>
+    Public Sub PressKey(target As Control, key As Keys)
+        For Each msg In {&H100, &H101}
+            Dim m = Message.Create(target.Handle, msg, New IntPtr(key), IntPtr.Zero)
+            target.GetType().GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(target, {m})
+        Next
+        Application.DoEvents()
+    End Sub
 End Module
