@@ -162,7 +162,7 @@ Namespace NET.MegaGrid
             Public Spacing As Integer
         End Class
 
-        ''' <summary>A row the user added (Flag 1), changed (2) or deletes (-1), not yet sent.</summary>
+        ''' <summary>A row the user added (Flag 1: it has no tag yet), changed (2) or deletes (-1), not yet sent.</summary>
         Private Class PendingRow
             Public Grid As SubGrid
             Public Row As DataGridViewRow
@@ -282,7 +282,7 @@ Namespace NET.MegaGrid
             g.Bar.Controls.Add(g.TitleLabel)
 
             Dim v As New DataGridView With {.BorderStyle = BorderStyle.None, .Margin = Padding.Empty,
-                .ReadOnly = [ReadOnly], .AllowUserToAddRows = Not [ReadOnly], .AllowUserToDeleteRows = Not [ReadOnly], .AllowUserToResizeRows = False,
+                .ReadOnly = [ReadOnly], .AllowUserToAddRows = False, .AllowUserToDeleteRows = False, .AllowUserToResizeRows = False,
                 .AllowUserToResizeColumns = ResizeColumns, .MultiSelect = SelectMultiCells,
                 .RowHeadersVisible = Not [ReadOnly], .SelectionMode = If(SelectRow, DataGridViewSelectionMode.FullRowSelect,
                     If([ReadOnly], DataGridViewSelectionMode.CellSelect, DataGridViewSelectionMode.RowHeaderSelect)),
@@ -313,6 +313,8 @@ Namespace NET.MegaGrid
                 Next
             End If
             AddHandler v.CellPainting, AddressOf PaintCell
+            AddHandler v.RowsAdded, Sub() FitAll()
+            AddHandler v.RowsRemoved, Sub() FitAll()
             AddHandler v.CellFormatting, Sub(s, e)
                                              If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 AndAlso matches.Contains(v.Rows(e.RowIndex).Cells(e.ColumnIndex)) Then
                                                  e.CellStyle.BackColor = SearchHighlightBackColor
@@ -334,15 +336,21 @@ Namespace NET.MegaGrid
                                                         BeginInvoke(New MethodInvoker(Sub() ReportMove(g)))
                                                     End Sub
             AddHandler v.CellBeginEdit, Sub(s, e) Track(g, v.Rows(e.RowIndex))
-            AddHandler v.UserAddedRow, Sub(s, e)
-                                           If e.Row.Index > 0 Then Track(g, v.Rows(e.Row.Index - 1)).Flag = 1
-                                       End Sub
             AddHandler v.CellValueChanged, Sub(s, e) CellChanged(v, e.RowIndex, e.ColumnIndex)
             AddHandler v.CurrentCellDirtyStateChanged, Sub()
                                                            If v.IsCurrentCellDirty AndAlso Not TypeOf v.CurrentCell Is DataGridViewTextBoxCell Then v.CommitEdit(DataGridViewDataErrorContexts.Commit)
                                                        End Sub
-            AddHandler v.RowValidated, Sub(s, e) RowLeft(v, e.RowIndex)
-            AddHandler v.UserDeletingRow, Sub(s, e) e.Cancel = Not SendRows(New List(Of PendingRow) From {New PendingRow With {.Grid = g, .Row = e.Row, .Flag = -1}})
+            AddHandler v.RowLeave, Sub(s, e)
+                                       Dim row = v.Rows(e.RowIndex)
+                                       BeginInvoke(New MethodInvoker(Sub() RowLeft(row)))
+                                   End Sub
+            AddHandler v.KeyDown, Sub(s, e)
+                                      If e.KeyCode <> Keys.Delete OrElse v.ReadOnly OrElse v.IsCurrentCellInEditMode Then Return
+                                      ' The selected rows go once MGEditChangeRows lets them, each on its own.
+                                      For Each row In v.SelectedRows.Cast(Of DataGridViewRow)().Where(Function(r) r.Index < DataRows(v)).ToList()
+                                          If SendRows(New List(Of PendingRow) From {New PendingRow With {.Grid = g, .Row = row, .Flag = -1}}) Then v.Rows.Remove(row)
+                                      Next
+                                  End Sub
             g.Order = DisplayOrder(v)
             g.View = v
             subGrids.Add(g)
@@ -365,17 +373,21 @@ Namespace NET.MegaGrid
             Do While DataRows(v) > count
                 v.Rows.RemoveAt(DataRows(v) - 1)
             Loop
-            If DataRows(v) < count Then v.Rows.Add(count - DataRows(v))
+            If Not v.ReadOnly AndAlso v.Rows.Count = 0 Then v.Rows.Add()
+            If DataRows(v) < count Then v.Rows.Insert(DataRows(v), count - DataRows(v))
             For r = 0 To Math.Min(FixedRows, count) - 1
                 v.Rows(r).Frozen = True
                 v.Rows(r).DefaultCellStyle.BackColor = FixedColor
             Next
             v.ClearSelection()
-            FitAll()
         End Sub
 
+        ''' <summary>
+        ''' The rows, less the blank line that ends an editable sub-grid: typing in it adds a row. The
+        ''' stand-in keeps this line itself, as Mono's grid moves away from its own new-row line.
+        ''' </summary>
         Private Shared Function DataRows(v As DataGridView) As Integer
-            Return v.Rows.Count - If(v.AllowUserToAddRows, 1, 0)
+            Return v.Rows.Count - If(v.ReadOnly, 0, 1)
         End Function
 
         ''' <summary>Each bar and sub-grid spans the width; a sub-grid is as tall as its rows, at most its share of the visible height.</summary>
@@ -658,7 +670,6 @@ Namespace NET.MegaGrid
             Dim current = g.View.CurrentCell
             lastSelRowIndex = If(current Is Nothing, -1, current.RowIndex)
             lastSelColIndex = If(current Is Nothing, -1, current.ColumnIndex - checkOffset)
-            FitAll()
             Return True
         End Function
 
@@ -666,7 +677,6 @@ Namespace NET.MegaGrid
             Dim row = GetRow(gridIndex, sectionIndex, rowIndex)
             If row Is Nothing Then Return
             row.DataGridView.Rows.Remove(row)
-            FitAll()
         End Sub
 #End Region
 
@@ -754,6 +764,7 @@ Namespace NET.MegaGrid
                 g.Order = DisplayOrder(g.View)
             Next
             quiet = False
+            FitAll()
         End Sub
 
         Public Sub ConfigureEditRow(ByVal sectionIndex As Integer, ByVal rowIndex As Integer, ByVal tag As Object)
@@ -780,9 +791,9 @@ Namespace NET.MegaGrid
         Public Sub ClearGrid()
             For Each g In subGrids
                 g.View.Rows.Clear()
+                If Not g.View.ReadOnly Then g.View.Rows.Add()
             Next
             pending.Clear()
-            FitAll()
         End Sub
 
         ''' <summary>The text a cell sends: a check box's YES or NO, "" for no value.</summary>
@@ -793,7 +804,8 @@ Namespace NET.MegaGrid
 
         Private Function Track(g As SubGrid, row As DataGridViewRow) As PendingRow
             If Not pending.ContainsKey(row) Then
-                pending(row) = New PendingRow With {.Grid = g, .Row = row, .Original = row.Cells.Cast(Of DataGridViewCell)().Select(Function(c) c.Value).ToArray()}
+                pending(row) = New PendingRow With {.Grid = g, .Row = row, .Flag = If(row.Tag Is Nothing, 1, 2),
+                    .Original = row.Cells.Cast(Of DataGridViewCell)().Select(Function(c) c.Value).ToArray()}
             End If
             Return pending(row)
         End Function
@@ -802,18 +814,20 @@ Namespace NET.MegaGrid
             If rowIndex < 0 OrElse columnIndex < checkOffset OrElse Not pending.ContainsKey(v.Rows(rowIndex)) Then Return
             Dim p = pending(v.Rows(rowIndex))
             If Not p.Changed.Contains(columnIndex - checkOffset) Then p.Changed.Add(columnIndex - checkOffset)
+            If rowIndex = DataRows(v) Then v.Rows.Add()
             If EditMode = enumEditMode.Batch Then v.Rows(rowIndex).Cells(columnIndex).Style.BackColor = EditBatchDirtyCellBkColor
         End Sub
 
-        ''' <summary>A changed row is sent when the user leaves it, except in Batch mode, where it waits for Update.</summary>
-        Private Sub RowLeft(v As DataGridView, rowIndex As Integer)
-            If rowIndex < 0 OrElse rowIndex >= v.Rows.Count OrElse Not pending.ContainsKey(v.Rows(rowIndex)) Then Return
-            Dim p = pending(v.Rows(rowIndex))
-            If p.Changed.Count = 0 Then
-                pending.Remove(p.Row)
+        ''' <summary>A changed row is sent once the user has left it, except in Batch mode, where it waits for Update.</summary>
+        Private Sub RowLeft(row As DataGridViewRow)
+            ' Mono's grid also says a row is left when another cell of it is entered.
+            Dim v = row.DataGridView
+            If v IsNot Nothing AndAlso v.ContainsFocus AndAlso v.CurrentCellAddress.Y = row.Index Then Return
+            If Not pending.ContainsKey(row) OrElse pending(row).Changed.Count = 0 Then
+                pending.Remove(row)
             ElseIf EditMode <> enumEditMode.Batch Then
-                pending.Remove(p.Row)
-                BeginInvoke(New MethodInvoker(Sub() SendRows(New List(Of PendingRow) From {p})))
+                Dim p = pending(row)
+                SendRows(New List(Of PendingRow) From {p})
             End If
         End Sub
 
@@ -858,7 +872,6 @@ Namespace NET.MegaGrid
                     allDone = False
                 End If
             Next
-            FitAll()
             Return allDone
         End Function
 
@@ -881,7 +894,6 @@ Namespace NET.MegaGrid
                 Revert(p)
             Next
             pending.Clear()
-            FitAll()
         End Sub
 #End Region
 

@@ -37,6 +37,23 @@ Public Module UI
         Return Descendants(grid).OfType(Of Label)().Select(Function(l) l.Text).ToArray()
     End Function
 
+    ''' <summary>The test's own EditCities.txt, where EditModeForm looks for it.</summary>
+    Public ReadOnly EditFile As String = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "misc", "EditCities.txt"))
+
+    Public Const EditHeader As String = "ID|Latitude|Longitude|City|Province/State|Country|National Flag|In North America?|Last Updated Date"
+
+    ''' <summary>Writes the test's data file, then opens the Edit Mode window with the main window's button.</summary>
+    Public Function OpenEditMode(main As Form, ParamArray rows As String()) As Demo.EditModeForm
+        IO.File.WriteAllLines(EditFile, {EditHeader}.Concat(rows))
+        Member(Of Button)(main, "btnEditGrid").PerformClick()
+        Application.DoEvents()
+        Return Application.OpenForms.OfType(Of Demo.EditModeForm)().Last()
+    End Function
+
+    Public Function EditLines() As String()
+        Return IO.File.ReadAllLines(EditFile).Skip(1).ToArray()
+    End Function
+
     Public Function ColumnOf(v As DataGridView, title As String) As Integer
         Return v.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.HeaderText.Split(ChrW(10)).Contains(title)).Index
     End Function
@@ -56,6 +73,7 @@ Public Module Mouse
 
     ''' <summary>Presses and releases a mouse button at a point of the control, as the window system tells it.</summary>
     Public Sub ClickAt(target As Control, p As Drawing.Point, Optional button As MouseButtons = MouseButtons.Left)
+        target.Focus()
         Dim down = If(button = MouseButtons.Right, &H204, &H201)
         Dim position = New IntPtr((p.Y << 16) Or (p.X And &HFFFF))
         For Each msg In {down, down + 1}
@@ -69,6 +87,18 @@ Public Module Mouse
     Public Sub ClickCell(v As DataGridView, row As Integer, column As Integer, Optional button As MouseButtons = MouseButtons.Left)
         Dim r = v.GetCellDisplayRectangle(column, row, False)
         ClickAt(v, New Drawing.Point(r.X + r.Width \ 2, r.Y + r.Height \ 2), button)
+    End Sub
+
+    ''' <summary>Types a value into a cell as the user does: a click on it, then the value in its editor.</summary>
+    Public Sub TypeInto(v As DataGridView, row As Integer, title As String, text As String)
+        ClickCell(v, row, ColumnOf(v, title))
+        v.BeginEdit(True)
+        If TypeOf v.EditingControl Is ComboBox Then
+            DirectCast(v.EditingControl, ComboBox).SelectedItem = text
+        Else
+            v.EditingControl.Text = text
+        End If
+        Application.DoEvents()
     End Sub
 
     ''' <summary>Chooses an item of a shown popup menu, as the menu does for a click on it.</summary>
