@@ -314,6 +314,8 @@ Namespace NET.MegaGrid
             End If
             AddHandler v.CellPainting, AddressOf PaintCell
             AddHandler v.RowsAdded, Sub() FitAll()
+            ' Mono's grid selects its first cell once shown; nothing is selected until the user clicks.
+            AddHandler v.HandleCreated, Sub() BeginInvoke(New MethodInvoker(AddressOf v.ClearSelection))
             AddHandler v.RowsRemoved, Sub() FitAll()
             AddHandler v.CellFormatting, Sub(s, e)
                                              If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 AndAlso matches.Contains(v.Rows(e.RowIndex).Cells(e.ColumnIndex)) Then
@@ -514,7 +516,7 @@ Namespace NET.MegaGrid
                 If PopupMenu IsNot Nothing Then PopupMenu.Show(Control.MousePosition)
                 Return
             End If
-            If currGrid >= 0 AndAlso currGrid <> gridIndex Then RaiseEvent MGChangeGrid(Me, New ChangeGridEventArgs With {.CurrGridIndex = gridIndex})
+            Dim switched = currGrid >= 0 AndAlso currGrid <> gridIndex
             currGrid = gridIndex
             If e.ColumnIndex < checkOffset Then
                 Dim cell = g.View.Rows(e.RowIndex).Cells(0)
@@ -523,6 +525,7 @@ Namespace NET.MegaGrid
             Else
                 RaiseEvent MGSelectCell(Me, New SelectCellEventArgs With {.SectionIndex = g.SectionIndex, .CurrRowIndex = e.RowIndex, .CurrColumnIndex = e.ColumnIndex - checkOffset})
             End If
+            If switched Then RaiseEvent MGChangeGrid(Me, New ChangeGridEventArgs With {.CurrGridIndex = gridIndex})
         End Sub
 
         ''' <summary>The selected cells of a sub-grid, in row order; one a row when whole rows are selected.</summary>
