@@ -805,13 +805,13 @@ Namespace NET.MegaGrid
             Return Convert.ToString(cell.Value)
         End Function
 
-        Private Function Track(g As SubGrid, row As DataGridViewRow) As PendingRow
+        ''' <summary>Keeps a row's values as they were before the user's first edit in it.</summary>
+        Private Sub Track(g As SubGrid, row As DataGridViewRow)
             If Not pending.ContainsKey(row) Then
                 pending(row) = New PendingRow With {.Grid = g, .Row = row, .Flag = If(row.Tag Is Nothing, 1, 2),
                     .Original = row.Cells.Cast(Of DataGridViewCell)().Select(Function(c) c.Value).ToArray()}
             End If
-            Return pending(row)
-        End Function
+        End Sub
 
         Private Sub CellChanged(v As DataGridView, rowIndex As Integer, columnIndex As Integer)
             If rowIndex < 0 OrElse columnIndex < checkOffset OrElse Not pending.ContainsKey(v.Rows(rowIndex)) Then Return
