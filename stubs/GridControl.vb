@@ -861,9 +861,7 @@ Namespace NET.MegaGrid
             For i = 0 To rows.Count - 1
                 Dim p = rows(i)
                 Dim ev = DirectCast(args.RowsList(i), EventEditGridRow)
-                For Each j In p.Changed
-                    p.Row.Cells(j + checkOffset).Style.BackColor = Color.Empty
-                Next
+                Unshade(p)
                 If ev.Success Then
                     p.Row.Tag = ev.Tag
                     For Each c As EventEditGridCell In ev.CellsList
@@ -878,6 +876,13 @@ Namespace NET.MegaGrid
             Return allDone
         End Function
 
+        ''' <summary>Takes Batch mode's shading off the row's changed cells.</summary>
+        Private Sub Unshade(p As PendingRow)
+            For Each j In p.Changed
+                p.Row.Cells(j + checkOffset).Style.BackColor = Color.Empty
+            Next
+        End Sub
+
         ''' <summary>A new row goes away; a changed one takes back its values.</summary>
         Private Sub Revert(p As PendingRow)
             If p.Flag = 1 Then
@@ -891,9 +896,7 @@ Namespace NET.MegaGrid
 
         Private Sub CancelPending()
             For Each p In pending.Values.ToList()
-                For Each j In p.Changed
-                    p.Row.Cells(j + checkOffset).Style.BackColor = Color.Empty
-                Next
+                Unshade(p)
                 Revert(p)
             Next
             pending.Clear()
