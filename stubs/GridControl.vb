@@ -343,6 +343,7 @@ Namespace NET.MegaGrid
                                                            If v.IsCurrentCellDirty AndAlso Not TypeOf v.CurrentCell Is DataGridViewTextBoxCell Then v.CommitEdit(DataGridViewDataErrorContexts.Commit)
                                                        End Sub
             AddHandler v.RowLeave, Sub(s, e)
+                                       If v.ReadOnly Then Return
                                        Dim row = v.Rows(e.RowIndex)
                                        BeginInvoke(New MethodInvoker(Sub() RowLeft(row)))
                                    End Sub
