@@ -471,6 +471,12 @@ Namespace NET.MegaGrid
             Dim x = TryCast(DirectCast(sender, DataGridView).Rows(e.RowIndex).Cells(e.ColumnIndex).Tag, CellExtra)
             If x Is Nothing OrElse (x.Image Is Nothing AndAlso x.Annotation = "") Then Return
             e.PaintBackground(e.ClipBounds, True)
+            ' Mono's PaintBackground leaves out the selection colour.
+            If (e.State And DataGridViewElementStates.Selected) <> 0 Then
+                Using b As New SolidBrush(e.CellStyle.SelectionBackColor)
+                    e.Graphics.FillRectangle(b, e.CellBounds.X, e.CellBounds.Y, e.CellBounds.Width - 1, e.CellBounds.Height - 1)
+                End Using
+            End If
             Dim r = e.CellBounds
             r.Inflate(-2, -1)
             If x.Image IsNot Nothing Then
