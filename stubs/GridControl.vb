@@ -888,6 +888,7 @@ Namespace NET.MegaGrid
             For Each j In p.Changed
                 p.Row.Cells(j + checkOffset).Style.BackColor = Color.Empty
             Next
+            p.Row.DataGridView.InvalidateRow(p.Row.Index)
         End Sub
 
         ''' <summary>A new row goes away; a changed one takes back its values.</summary>
@@ -902,11 +903,13 @@ Namespace NET.MegaGrid
         End Sub
 
         Private Sub CancelPending()
-            For Each p In pending.Values.ToList()
+            ' Rows leave the list first, so that Revert's writes are not taken as new changes.
+            Dim rows = pending.Values.ToList()
+            pending.Clear()
+            For Each p In rows
                 Unshade(p)
                 Revert(p)
             Next
-            pending.Clear()
         End Sub
 #End Region
 

@@ -102,15 +102,25 @@ Public Class EditModeTests
     End Sub
 
     <Fact>
-    Public Sub BatchModeSavesTheChangedRowsTogetherOnUpdate()
+    Public Sub BatchModeSavesTheChangedRowsTogetherOnUpdateAndTakesThemBackOnCancel()
         Member(Of ComboBox)(edit, "cbxEditModes").SelectedIndex = 4
         Dim v = Grid()
+        Dim press = Sub(text As String) Descendants(Member(Of GridControl)(edit, "MegaGridEdit")).OfType(Of ToolStrip)().Single().Items.Cast(Of ToolStripItem)().First(Function(i) i.Text = text).PerformClick()
         TypeInto(v, 0, "City", "Anchorage Bowl")
         TypeInto(v, 2, "City", "Frobisher Bay")
         ClickCell(v, 1, ColumnOf(v, "City"))
         Assert.Equal({Anchorage, Copenhagen, Iqaluit}, EditLines())
-        Descendants(Member(Of GridControl)(edit, "MegaGridEdit")).OfType(Of ToolStrip)().Single().Items.Cast(Of ToolStripItem)().First(Function(i) i.Text = "Update").PerformClick()
-        Assert.Equal({Anchorage.Replace("Anchorage|", "Anchorage Bowl|"), Copenhagen, Iqaluit.Replace("Iqaluit", "Frobisher Bay")}, EditLines())
+        press("Update")
+        Dim updated = {Anchorage.Replace("Anchorage|", "Anchorage Bowl|"), Copenhagen, Iqaluit.Replace("Iqaluit", "Frobisher Bay")}
+        Assert.Equal(updated, EditLines())
+        TypeInto(v, 0, "Province/State", "Alaska Region")
+        TypeInto(v, 1, "City", "Kobenhavn")
+        ClickCell(v, 2, ColumnOf(v, "City"))
+        press("Cancel")
+        Assert.Equal({"Anchorage Bowl", "Copenhagen", "Frobisher Bay", ""}, Texts(v, "City"))
+        Assert.Equal("Alaska", Texts(v, "Province/State")(0))
+        Assert.Equal(updated, EditLines())
+        Assert.All(v.Rows.Cast(Of DataGridViewRow)().SelectMany(Function(r) r.Cells.Cast(Of DataGridViewCell)()), Sub(c) Assert.Equal(Drawing.Color.Empty, c.Style.BackColor))
     End Sub
 
     <Fact>
