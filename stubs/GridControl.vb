@@ -876,7 +876,9 @@ Namespace NET.MegaGrid
                     Next
                 Else
                     If p.Flag <> -1 Then Revert(p)
-                    MessageBox.Show(ev.Message)
+                    MessageBox.Show(FindForm(), ev.Message)
+                    ' Under Mono the grid takes no keys after the box closes until it is given the focus again.
+                    p.Grid.View.Focus()
                     allDone = False
                 End If
             Next
