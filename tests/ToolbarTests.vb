@@ -2,10 +2,6 @@ Imports NET.MegaGrid
 
 ''' <summary>The grid's top toolbar: search, icons, and the main window's two toggles.</summary>
 Public Class ToolbarTests
-    Private Shared Function Item(grid As GridControl, text As String) As ToolStripItem
-        Return Descendants(grid).OfType(Of ToolStrip)().Single().Items.Cast(Of ToolStripItem)().First(Function(i) i.Text = text)
-    End Function
-
     <Fact>
     Public Sub SearchReportsItsTotalAndMovesBetweenMatches()
         Using form = OpenMain()
@@ -16,13 +12,13 @@ Public Class ToolbarTests
             PressKey(box, Keys.Enter)
             ' The city and its province.
             Assert.Equal("Total Matches: 2", events.Text)
-            Item(grid, ">").PerformClick()
+            ToolbarItem(grid, ">").PerformClick()
             Assert.Equal("Switch to search match with index 0", events.Text)
-            Item(grid, ">").PerformClick()
+            ToolbarItem(grid, ">").PerformClick()
             Assert.Equal("Switch to search match with index 1", events.Text)
-            Item(grid, ">").PerformClick()
+            ToolbarItem(grid, ">").PerformClick()
             Assert.Equal("Switch to search match with index 0", events.Text)
-            Item(grid, "<").PerformClick()
+            ToolbarItem(grid, "<").PerformClick()
             Assert.Equal("Switch to search match with index 1", events.Text)
         End Using
     End Sub
@@ -30,7 +26,7 @@ Public Class ToolbarTests
     <Fact>
     Public Sub IconsReportTheirIndex()
         Using form = OpenMain()
-            Item(Member(Of GridControl)(form, "MegaGrid"), "Annotation").PerformClick()
+            ToolbarItem(Member(Of GridControl)(form, "MegaGrid"), "Annotation").PerformClick()
             Assert.Equal("Icon with index 2 was clicked.", Member(Of TextBox)(form, "txtEventInfo").Text)
         End Using
     End Sub
@@ -43,7 +39,7 @@ Public Class ToolbarTests
             Dim topBar = Member(Of CheckBox)(form, "chkToggleTopBar")
             Dim annotation = Member(Of CheckBox)(form, "chkToggleAnnot")
             annotation.Checked = True
-            Assert.False(Item(grid, "Annotation").Available)
+            Assert.False(ToolbarItem(grid, "Annotation").Available)
             topBar.Checked = True
             Assert.False(toolbar.Visible)
             Assert.False(annotation.Enabled)
@@ -51,7 +47,7 @@ Public Class ToolbarTests
             Assert.True(toolbar.Visible)
             Assert.True(annotation.Enabled)
             annotation.Checked = False
-            Assert.True(Item(grid, "Annotation").Available)
+            Assert.True(ToolbarItem(grid, "Annotation").Available)
         End Using
     End Sub
 End Class

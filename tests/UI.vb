@@ -33,6 +33,11 @@ Public Module UI
         Return Descendants(grid).OfType(Of DataGridView)().ToList()
     End Function
 
+    ''' <summary>The item of the grid's toolbar with that text.</summary>
+    Public Function ToolbarItem(grid As GridControl, text As String) As ToolStripItem
+        Return Descendants(grid).OfType(Of ToolStrip)().Single().Items.Cast(Of ToolStripItem)().First(Function(i) i.Text = text)
+    End Function
+
     Public Function Labels(grid As Control) As String()
         Return Descendants(grid).OfType(Of Label)().Select(Function(l) l.Text).ToArray()
     End Function
