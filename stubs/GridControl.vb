@@ -784,7 +784,11 @@ Namespace NET.MegaGrid
         ''' <summary>Sets a cell's value; a combo box cell takes the index of its item, a check box YES or NO.</summary>
         Public Sub ConfigureEditCell(ByVal sectionIndex As Integer, ByVal rowIndex As Integer, ByVal columnIndex As Integer, ByVal sValue As String)
             Dim cell = GetCell(-1, sectionIndex, rowIndex, columnIndex)
-            If cell Is Nothing Then Return
+            If cell IsNot Nothing Then SetEditText(cell, sValue)
+        End Sub
+
+        ''' <summary>Sets a cell from the text that edits use, the text EditText gives back.</summary>
+        Private Shared Sub SetEditText(cell As DataGridViewCell, sValue As String)
             Dim combo = TryCast(cell.OwningColumn, DataGridViewComboBoxColumn)
             Dim index As Integer
             If TypeOf cell Is DataGridViewCheckBoxCell Then
@@ -810,6 +814,13 @@ Namespace NET.MegaGrid
         Private Shared Function CellText(cell As DataGridViewCell) As String
             If TypeOf cell Is DataGridViewCheckBoxCell Then Return If(CBool(If(cell.Value, False)), "YES", "NO")
             Return Convert.ToString(cell.Value)
+        End Function
+
+        ''' <summary>The text a cell sends in an edit: a combo box's item index, else its CellText.</summary>
+        Private Shared Function EditText(cell As DataGridViewCell) As String
+            Dim combo = TryCast(cell.OwningColumn, DataGridViewComboBoxColumn)
+            If combo Is Nothing OrElse cell.Value Is Nothing Then Return CellText(cell)
+            Return Convert.ToString(combo.Items.IndexOf(cell.Value))
         End Function
 
         ''' <summary>Keeps a row's values as they were before the user's first edit in it.</summary>
@@ -857,7 +868,7 @@ Namespace NET.MegaGrid
                     .RowIndex = p.Row.Index, .MainRowIndex = main}
                 If p.Flag <> -1 Then
                     For Each j In If(p.Flag = 1, Enumerable.Range(0, Columns.Count), p.Changed.AsEnumerable())
-                        ev.CellsList.Add(New EventEditGridCell With {.ColumnName = Columns(j).ColumnTitle_1, .OrigColumnIndex = j, .NewValue = CellText(p.Row.Cells(j + checkOffset))})
+                        ev.CellsList.Add(New EventEditGridCell With {.ColumnName = Columns(j).ColumnTitle_1, .OrigColumnIndex = j, .NewValue = EditText(p.Row.Cells(j + checkOffset))})
                     Next
                 End If
                 args.RowsList.Add(ev)
@@ -872,7 +883,7 @@ Namespace NET.MegaGrid
                 If ev.Success Then
                     p.Row.Tag = ev.Tag
                     For Each c As EventEditGridCell In ev.CellsList
-                        If CellText(p.Row.Cells(c.OrigColumnIndex + checkOffset)) <> c.NewValue Then p.Row.Cells(c.OrigColumnIndex + checkOffset).Value = c.NewValue
+                        If EditText(p.Row.Cells(c.OrigColumnIndex + checkOffset)) <> c.NewValue Then SetEditText(p.Row.Cells(c.OrigColumnIndex + checkOffset), c.NewValue)
                     Next
                 Else
                     If p.Flag <> -1 Then Revert(p)

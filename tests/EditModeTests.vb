@@ -35,9 +35,10 @@ Public Class EditModeTests
     Public Sub ChangedRowIsWrittenWhenLeft()
         Dim v = Grid()
         TypeInto(v, 1, "City", "Kobenhavn")
+        TypeInto(v, 1, "Country", "Finland")
         Assert.Equal({Anchorage, Copenhagen, Iqaluit}, EditLines())
         ClickCell(v, 0, ColumnOf(v, "City"))
-        Assert.Equal({Anchorage, "2|55°40'N|12°34'E|Kobenhavn|Capital Region|Denmark||NO|2017-09-08", Iqaluit}, EditLines())
+        Assert.Equal({Anchorage, "2|55°40'N|12°34'E|Kobenhavn|Capital Region|Finland||NO|2017-09-08", Iqaluit}, EditLines())
     End Sub
 
     <Fact>

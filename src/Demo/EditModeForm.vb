@@ -500,7 +500,10 @@ Public Class EditModeForm
             ElseIf ((eegc.ColumnName = "Province/State") And (eegc.OrigColumnIndex = 4)) Then 'Province/State
                 objRow.ProvState = sRetStr
             ElseIf ((eegc.ColumnName = "Country") And (eegc.OrigColumnIndex = 5)) Then  'Country
-                objRow.Country = sRetStr
+                ' The cell sends the index of its combo item, so the name comes from the list that
+                ' PopulateData gave the combo of this row's section.
+                Dim iSection = If(objEEGR.GridIndex = -1, objEEGR.SectionIndex, If(chkAllowSections.Checked, objEEGR.GridIndex, -1))
+                objRow.Country = If(iSection = -1, CountriesArray, If(iSection = 0, N_CountriesArray, E_CountriesArray))(Convert.ToInt16(sRetStr))
             ElseIf ((eegc.ColumnName = "National Flag") And (eegc.OrigColumnIndex = 6)) Then  'National Flag
                 objRow.NationalFlagImage = sRetStr
             ElseIf ((eegc.ColumnName = "In North America?") And (eegc.OrigColumnIndex = 7)) Then  'In North America?
