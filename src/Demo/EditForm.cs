@@ -150,10 +150,10 @@ namespace Demo
                         try
                         {
                             sNationalFlagImage = cols[6].Trim();
-                            // Path.GetFullPath resolves a relative flag path against the process's
-                            // current directory, not against sLocDir.
+                            // A relative flag path is resolved against sLocDir, the folder that
+                            // saving makes it relative to.
                             if (sNationalFlagImage != "")
-                                editRow.NationalFlagImage = Path.GetFullPath(sNationalFlagImage);
+                                editRow.NationalFlagImage = Path.GetFullPath(Path.Combine(sLocDir, sNationalFlagImage));
                         }
                         catch (Exception)
                         {
@@ -204,6 +204,9 @@ namespace Demo
                 // sections are added in the designer; the counts must equal the rows placed in
                 // each.
                 MegaGridCtrl.Sections[0].RowsCount = iNA;
+                // The previous reload's icons are released before new ones are read.
+                if (MegaGridCtrl.Sections[0].SectionImage != null) MegaGridCtrl.Sections[0].SectionImage.Dispose();
+                if (MegaGridCtrl.Sections[1].SectionImage != null) MegaGridCtrl.Sections[1].SectionImage.Dispose();
                 MegaGridCtrl.Sections[0].SectionImage = Image.FromFile(Path.GetFullPath(Path.Combine(sLocDir, @"..\..\misc\")) + "Icon_N.png");
                 MegaGridCtrl.Sections[1].RowsCount = iEA;
                 MegaGridCtrl.Sections[1].SectionImage = Image.FromFile(Path.GetFullPath(Path.Combine(sLocDir, @"..\..\misc\")) + "Icon_E.png");
@@ -539,9 +542,12 @@ namespace Demo
                     StringBuilder sPath = new StringBuilder(256);
                     String sLocalDir = sLocDir;
                     // The arguments 16 and 128 are the Win32 directory and normal-file attributes,
-                    // so the flag path is stored relative to the base directory.
-                    PathRelativePathTo(sPath, sLocalDir, 16, editRow.NationalFlagImage, 128);
-                    sCompStr = sCompStr + "|" + sPath;
+                    // so the flag path is stored relative to the base directory. When no relative
+                    // path can be made, the stored path is kept as it is.
+                    if (PathRelativePathTo(sPath, sLocalDir, 16, editRow.NationalFlagImage, 128))
+                        sCompStr = sCompStr + "|" + sPath;
+                    else
+                        sCompStr = sCompStr + "|" + editRow.NationalFlagImage;
                 }
                 catch (Exception)
                 {

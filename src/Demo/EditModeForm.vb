@@ -172,9 +172,9 @@ Public Class EditModeForm
                     ' convert relative path to full path
                     Try
                         Dim sTemp = row(6).Trim()
-                        ' GetFullPath resolves a relative path against the current directory. An
-                        ' empty field skips the assignment.
-                        If sTemp <> "" Then thisRow.NationalFlagImage = Path.GetFullPath(sTemp)
+                        ' A relative path is resolved against the application directory, the folder
+                        ' that saving makes it relative to. An empty field skips the assignment.
+                        If sTemp <> "" Then thisRow.NationalFlagImage = Path.GetFullPath(Path.Combine(Me.sLocDir, sTemp))
                     Catch ex As Exception
                         thisRow.NationalFlagImage = ""
                     End Try
@@ -222,7 +222,9 @@ Public Class EditModeForm
             Next k
             MegaGridEdit.Sections(0).RowsCount = N_Counter
             ' Me.sLocDir is the application base directory. Image.FromFile throws if the icon is
-            ' missing, which aborts the reload.
+            ' missing, which aborts the reload. The previous reload's icons are released first.
+            If MegaGridEdit.Sections(0).SectionImage IsNot Nothing Then MegaGridEdit.Sections(0).SectionImage.Dispose()
+            If MegaGridEdit.Sections(1).SectionImage IsNot Nothing Then MegaGridEdit.Sections(1).SectionImage.Dispose()
             MegaGridEdit.Sections(0).SectionImage = Image.FromFile(Path.GetFullPath(Path.Combine(Me.sLocDir, "..\\..\\misc\\")) + "Icon_N.png")
             MegaGridEdit.Sections(1).RowsCount = E_Counter
             MegaGridEdit.Sections(1).SectionImage = Image.FromFile(Path.GetFullPath(Path.Combine(Me.sLocDir, "..\\..\\misc\\")) + "Icon_E.png")
@@ -751,10 +753,13 @@ Public Class EditModeForm
                 Dim SRootFolder As String
                 SRootFolder = sLocDir
                 ' 16 and 128 are the Win32 directory and normal-file attributes, so the path is
-                ' made relative to sLocDir as a folder. An exception keeps the stored path as it
-                ' is.
-                PathRelativePathTo(lpString, SRootFolder, 16, thisRow.NationalFlagImage, 128)
-                lines += "|" + lpString.ToString()
+                ' made relative to sLocDir as a folder. When no relative path can be made, or on
+                ' an exception, the stored path is kept as it is.
+                If PathRelativePathTo(lpString, SRootFolder, 16, thisRow.NationalFlagImage, 128) Then
+                    lines += "|" + lpString.ToString()
+                Else
+                    lines += "|" + thisRow.NationalFlagImage
+                End If
             Catch ex As Exception
                 lines += "|" + thisRow.NationalFlagImage
             End Try

@@ -164,6 +164,9 @@ Partial Public Class MainForm
                 End If
             Next
             MegaGrid.Sections(0).RowsCount = nNACount
+            ' The previous rebuild's icons are released before new ones are read.
+            If MegaGrid.Sections(0).SectionImage IsNot Nothing Then MegaGrid.Sections(0).SectionImage.Dispose()
+            If MegaGrid.Sections(1).SectionImage IsNot Nothing Then MegaGrid.Sections(1).SectionImage.Dispose()
             If chkShowSectionIcon.Checked Then
                 ' Image.FromFile throws if the icon file is missing from the misc folder.
                 MegaGrid.Sections(0).SectionImage = Image.FromFile(path + "Icon_N.png")
