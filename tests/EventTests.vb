@@ -12,7 +12,7 @@ Public Class EventTests
             Dim v = Views(Member(Of GridControl)(form, "MegaGrid")).Single()
             ClickCell(v, 2, ColumnOf(v, "City"))
             Assert.Equal("Select cell at row 2 -  column 3", EventText(form))
-            Assert.Equal("Row 2 - Column 3" & vbCrLf, MessageOf(Sub() Member(Of Button)(form, "chkGetSelCells").PerformClick()))
+            Assert.Equal("Row 2 - Column 3" & vbCrLf, MessageOf(Sub() Member(Of Button)(form, "btnGetSelCells").PerformClick()))
         End Using
     End Sub
 

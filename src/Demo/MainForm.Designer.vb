@@ -33,7 +33,7 @@ Partial Class MainForm
         Dim Section1 As NET.MegaGrid.Section = New NET.MegaGrid.Section
         Dim Section2 As NET.MegaGrid.Section = New NET.MegaGrid.Section
         Me.btnGetCheckedRows = New System.Windows.Forms.Button
-        Me.chkGetSelCells = New System.Windows.Forms.Button
+        Me.btnGetSelCells = New System.Windows.Forms.Button
         Me.btnClose = New System.Windows.Forms.Button
         Me.txtEventInfo = New System.Windows.Forms.TextBox
         Me.Opt = New System.Windows.Forms.GroupBox
@@ -76,14 +76,14 @@ Partial Class MainForm
         Me.btnGetCheckedRows.Text = "Get Data for Checked Row(s)"
         Me.btnGetCheckedRows.UseVisualStyleBackColor = True
         '
-        'chkGetSelCells
+        'btnGetSelCells
         '
-        Me.chkGetSelCells.Location = New System.Drawing.Point(254, 415)
-        Me.chkGetSelCells.Name = "chkGetSelCells"
-        Me.chkGetSelCells.Size = New System.Drawing.Size(169, 24)
-        Me.chkGetSelCells.TabIndex = 12
-        Me.chkGetSelCells.Text = "Get Data for Selected Cell(s)"
-        Me.chkGetSelCells.UseVisualStyleBackColor = True
+        Me.btnGetSelCells.Location = New System.Drawing.Point(254, 415)
+        Me.btnGetSelCells.Name = "btnGetSelCells"
+        Me.btnGetSelCells.Size = New System.Drawing.Size(169, 24)
+        Me.btnGetSelCells.TabIndex = 12
+        Me.btnGetSelCells.Text = "Get Data for Selected Cell(s)"
+        Me.btnGetSelCells.UseVisualStyleBackColor = True
         '
         'btnClose
         '
@@ -627,7 +627,7 @@ Partial Class MainForm
         Me.Controls.Add(Me.btnChangeGridTitles)
         Me.Controls.Add(Me.Opt)
         Me.Controls.Add(Me.btnGetCheckedRows)
-        Me.Controls.Add(Me.chkGetSelCells)
+        Me.Controls.Add(Me.btnGetSelCells)
         Me.Controls.Add(Me.btnClose)
         Me.Controls.Add(Me.txtEventInfo)
         Me.Name = "MainForm"
@@ -641,7 +641,7 @@ Partial Class MainForm
 
     End Sub
     Private WithEvents btnGetCheckedRows As Button
-    Private WithEvents chkGetSelCells As Button
+    Private WithEvents btnGetSelCells As Button
     Private WithEvents btnClose As Button
     Private WithEvents txtEventInfo As TextBox
     Private WithEvents Opt As GroupBox

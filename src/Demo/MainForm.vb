@@ -23,11 +23,10 @@ Partial Public Class MainForm
 		Close()
 	End Sub
     Private Sub PopulateData()
-        Dim rowsCount As Integer
+        Dim nRowIndex As Integer
         Dim nNACount As Integer
         Dim nEURCount As Integer
-        Dim nNARowIndex As Integer
-        Dim nEURRowIndex As Integer
+        Dim nSectionIndex As Integer
         Dim path = System.AppDomain.CurrentDomain.BaseDirectory
         ' GetFullPath keeps the trailing separator of "misc\", so file names can be appended
         ' straight onto path below.
@@ -122,11 +121,11 @@ Partial Public Class MainForm
             MegaGrid.ElasticCordWidth = 1
         End If
 
-        Dim sBackColor As Integer
-        Dim sForeColor As Integer
+        Dim nBackColor As Integer
+        Dim nForeColor As Integer
 
-        sBackColor = 0
-        sForeColor = 0
+        nBackColor = 0
+        nForeColor = 0
         If chkSpecialColors.Checked Then
             MegaGrid.Columns(3).UseDefaultBackColor = False
             MegaGrid.Columns(3).UseDefaultForeColor = False
@@ -196,10 +195,9 @@ Partial Public Class MainForm
             MegaGrid.ConfigureAllGrids()
             nNACount = 0
             nEURCount = 0
-            nNARowIndex = 0
-            nEURRowIndex = 0
-            ' nNARowIndex holds the section index, and rowsCount holds the row's position inside
-            ' that section. For example, lines NA, EU, NA go to (0,0), (1,0) and (0,1).
+            nSectionIndex = 0
+            ' nRowIndex holds the row's position inside its section. For example, lines NA, EU, NA
+            ' go to (0,0), (1,0) and (0,1).
             For i = 0 To rowsArr.Count - 1
                 Dim item As Row = CType(rowsArr(i), Row)
                 Dim arrCells As String() = item.CellsArr
@@ -209,14 +207,14 @@ Partial Public Class MainForm
                 Dim sContinentName As String = arrCells(6)
                 sContinentName = sContinentName.Trim()
                 If sContinentName.CompareTo("North America") = 0 Then
-                    nNARowIndex = 0
-                    rowsCount = nNACount
+                    nSectionIndex = 0
+                    nRowIndex = nNACount
                 Else
-                    nNARowIndex = 1
-                    rowsCount = nEURCount
+                    nSectionIndex = 1
+                    nRowIndex = nEURCount
                 End If
                 ' Each row gets its own tag, and MaxTag moves on by one per configured row.
-                MegaGrid.ConfigureRow(nNARowIndex, rowsCount, MaxTag, False)
+                MegaGrid.ConfigureRow(nSectionIndex, nRowIndex, MaxTag, False)
                 MaxTag += 1
                 ' The last field is not written as a cell; with seven fields, that is the
                 ' continent.
@@ -226,11 +224,11 @@ Partial Public Class MainForm
                     sAnnotate = ""
                     ' Column 3 colors are passed as ARGB integers only when special colors are on.
                     If chkSpecialColors.Checked AndAlso j = 3 Then
-                        sBackColor = Me.MegaGrid.Columns(3).BackColor.ToArgb()
-                        sForeColor = Me.MegaGrid.Columns(3).ForeColor.ToArgb()
+                        nBackColor = Me.MegaGrid.Columns(3).BackColor.ToArgb()
+                        nForeColor = Me.MegaGrid.Columns(3).ForeColor.ToArgb()
                     Else
-                        sBackColor = 1
-                        sForeColor = 1
+                        nBackColor = 1
+                        nForeColor = 1
                     End If
                     ' Column 4 gets an annotation only in multiple-lines mode. Two names get a
                     ' bold custom note, and every other value gets "N/A".
@@ -246,11 +244,11 @@ Partial Public Class MainForm
                         End If
 
                     End If
-                    MegaGrid.ConfigureCellText(-1, nNARowIndex, rowsCount, j, strVal, False, sAnnotate, bBoldAnnotate, "", False, "", False, sBackColor, sForeColor, -1)
+                    MegaGrid.ConfigureCellText(-1, nSectionIndex, nRowIndex, j, strVal, False, sAnnotate, bBoldAnnotate, "", False, "", False, nBackColor, nForeColor, -1)
                     If j = 5 Then
                         ' The image file name comes from the trimmed cell text. For example,
                         ' "Canada" loads misc\Canada.bmp.
-                        MegaGrid.ConfigureCellImage(-1, nNARowIndex, rowsCount, j, 0, path + strVal + ".bmp", 20, 15, 5)
+                        MegaGrid.ConfigureCellImage(-1, nSectionIndex, nRowIndex, j, 0, path + strVal + ".bmp", 20, 15, 5)
                     End If
                 Next
                 If sContinentName.CompareTo("North America") = 0 Then
@@ -282,11 +280,11 @@ Partial Public Class MainForm
                     strVal = strVal.Trim()
                     sAnnotate = ""
                     If chkSpecialColors.Checked And j = 3 Then
-                        sBackColor = Me.MegaGrid.Columns(3).BackColor.ToArgb()
-                        sForeColor = Me.MegaGrid.Columns(3).ForeColor.ToArgb()
+                        nBackColor = Me.MegaGrid.Columns(3).BackColor.ToArgb()
+                        nForeColor = Me.MegaGrid.Columns(3).ForeColor.ToArgb()
                     Else
-                        sBackColor = 1
-                        sForeColor = 1
+                        nBackColor = 1
+                        nForeColor = 1
                     End If
                     If chkMutLines.Checked And j = 4 Then
                         sAnnotate = "N/A"
@@ -300,7 +298,7 @@ Partial Public Class MainForm
                         End If
 
                     End If
-                    MegaGrid.ConfigureCellText(-1, -1, i, j, strVal, False, sAnnotate, bBoldAnnotate, "", False, "", False, sBackColor, sForeColor, -1)
+                    MegaGrid.ConfigureCellText(-1, -1, i, j, strVal, False, sAnnotate, bBoldAnnotate, "", False, "", False, nBackColor, nForeColor, -1)
                     If j = 5 Then
                         MegaGrid.ConfigureCellImage(-1, -1, i, j, 0, path + strVal + ".bmp", 20, 15, 5)
                     End If
@@ -467,7 +465,7 @@ Partial Public Class MainForm
 
         txtEventInfo.Text = infoStr
     End Sub
-    Private Sub chkGetSelCells_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkGetSelCells.Click
+    Private Sub btnGetSelCells_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnGetSelCells.Click
         Dim sInfo As String
         Dim sTitle As String
         Dim nCellsCount As Integer
@@ -554,8 +552,8 @@ Partial Public Class MainForm
     Private Sub btnChangeGridTitles_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnChangeGridTitles.Click
         ' Titles are changed only when sections are off.
         If chkAllowSections.Checked Then Return
-        Dim nTotatGrids As Integer = Me.MegaGrid.GetTotalSubGrids()
-        For i = 0 To nTotatGrids - 1
+        Dim nTotalGrids As Integer = Me.MegaGrid.GetTotalSubGrids()
+        For i = 0 To nTotalGrids - 1
             ' Titles count from 1. For example, grid 0 gets "Grid New Title 1".
             Me.MegaGrid.SetSubGridTitle(i, "Grid New Title " & Convert.ToString(i + 1))
         Next
