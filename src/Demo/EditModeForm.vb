@@ -102,17 +102,17 @@ Public Class EditModeForm
 
     Private Sub PopulateData()
         Dim sRetStr As String
-        Dim iRetVal As Integer
+        Dim rowIndex As Integer
         Dim i As Integer
 
         Dim k As Integer
         Dim j As Integer
 
         ' setting misc folder to store icons and append it to file name
-        Dim sLocDir As String = AppDomain.CurrentDomain.BaseDirectory
-        sLocDir = Path.GetFullPath(Path.Combine(sLocDir, "..\..\misc\"))
+        Dim sMiscDir As String = AppDomain.CurrentDomain.BaseDirectory
+        sMiscDir = Path.GetFullPath(Path.Combine(sMiscDir, "..\..\misc\"))
 
-        Dim sFirstdate As DateTime
+        Dim MaxDate As DateTime
         Dim MinDate As DateTime
         Dim linenum As Integer
         Dim lineList As String()
@@ -221,13 +221,13 @@ Public Class EditModeForm
                 End If
             Next k
             MegaGridEdit.Sections(0).RowsCount = N_Counter
-            ' Me.sLocDir is the application base directory. Image.FromFile throws if the icon is
-            ' missing, which aborts the reload. The previous reload's icons are released first.
+            ' Image.FromFile throws if the icon is missing from sMiscDir, which aborts the reload.
+            ' The previous reload's icons are released first.
             If MegaGridEdit.Sections(0).SectionImage IsNot Nothing Then MegaGridEdit.Sections(0).SectionImage.Dispose()
             If MegaGridEdit.Sections(1).SectionImage IsNot Nothing Then MegaGridEdit.Sections(1).SectionImage.Dispose()
-            MegaGridEdit.Sections(0).SectionImage = Image.FromFile(Path.GetFullPath(Path.Combine(Me.sLocDir, "..\\..\\misc\\")) + "Icon_N.png")
+            MegaGridEdit.Sections(0).SectionImage = Image.FromFile(sMiscDir + "Icon_N.png")
             MegaGridEdit.Sections(1).RowsCount = E_Counter
-            MegaGridEdit.Sections(1).SectionImage = Image.FromFile(Path.GetFullPath(Path.Combine(Me.sLocDir, "..\\..\\misc\\")) + "Icon_E.png")
+            MegaGridEdit.Sections(1).SectionImage = Image.FromFile(sMiscDir + "Icon_E.png")
         Else
             MegaGridEdit.AllowSections = False
             MegaGridEdit.RowsCount = rowsArr.Count
@@ -269,12 +269,12 @@ Public Class EditModeForm
 
         ' /////////////////////////////////////////////////////////////////////////////////////////////////////////////
         ' ////////////////////// Configure LastUpdateDate ///////////////////////////////////////////////////////////////
-        sFirstdate = New DateTime(3000, 12, 1) ' Set a date that will be used to define the maximum selectable date
+        MaxDate = New DateTime(3000, 12, 1) ' Set a date that will be used to define the maximum selectable date
         ' The picker allows dates up to 3000-12-01, but CheckError rejects any date later than
         ' now.
         MinDate = New DateTime(2000, 12, 1) ' Set a date that will be used to define the minimum selectable date
         ' column index is 8, rowIndex = -1 so it will configure all last dates columns 
-        MegaGridEdit.ConfigureCellDatePicker(-1, 8, sFirstdate, MinDate, DateTimePickerFormat.Custom, "yyyy-MM-dd") 'Configure Date Time Picker Controls
+        MegaGridEdit.ConfigureCellDatePicker(-1, 8, MaxDate, MinDate, DateTimePickerFormat.Custom, "yyyy-MM-dd") 'Configure Date Time Picker Controls
 
         ' These calls come after every column, section and cell-type setting and before any cell
         ' value is set.
@@ -284,7 +284,7 @@ Public Class EditModeForm
         If MegaGridEdit.RowsCount = 0 Then
             MegaGridEdit.ClearGrid()
         Else
-            Dim secio As Integer = 0
+            Dim sectionIndex As Integer = 0
             Dim n_count As Integer = 0
             Dim e_count As Integer = 0
 
@@ -300,39 +300,39 @@ Public Class EditModeForm
                         ' Without sections the grid row is i. With sections each row goes to its
                         ' own section at the next free position. For example, rows NA, EU, NA
                         ' become (0,0), (1,0), (0,1).
-                        secio = 0
-                        iRetVal = n_count
+                        sectionIndex = 0
+                        rowIndex = n_count
                     Else
                         E_rowsArr.Add(thisRow)
-                        secio = 1
-                        iRetVal = e_count
+                        sectionIndex = 1
+                        rowIndex = e_count
                     End If
                 Else
-                    secio = -1
-                    iRetVal = i
+                    sectionIndex = -1
+                    rowIndex = i
                 End If
 
                 ' Be sure to configure right values in order to show data get expected results
-                MegaGridEdit.ConfigureEditRow(secio, iRetVal, thisRow.Tag)
-                MegaGridEdit.ConfigureEditCell(secio, iRetVal, 0, Convert.ToString(thisRow.ID))
-                MegaGridEdit.ConfigureEditCell(secio, iRetVal, 1, thisRow.Latitude)
-                MegaGridEdit.ConfigureEditCell(secio, iRetVal, 2, thisRow.Longitude)
-                MegaGridEdit.ConfigureEditCell(secio, iRetVal, 3, thisRow.City)
-                MegaGridEdit.ConfigureEditCell(secio, iRetVal, 4, thisRow.ProvState)
+                MegaGridEdit.ConfigureEditRow(sectionIndex, rowIndex, thisRow.Tag)
+                MegaGridEdit.ConfigureEditCell(sectionIndex, rowIndex, 0, Convert.ToString(thisRow.ID))
+                MegaGridEdit.ConfigureEditCell(sectionIndex, rowIndex, 1, thisRow.Latitude)
+                MegaGridEdit.ConfigureEditCell(sectionIndex, rowIndex, 2, thisRow.Longitude)
+                MegaGridEdit.ConfigureEditCell(sectionIndex, rowIndex, 3, thisRow.City)
+                MegaGridEdit.ConfigureEditCell(sectionIndex, rowIndex, 4, thisRow.ProvState)
 
-                If secio = -1 Then
+                If sectionIndex = -1 Then
                     ' The cell holds the country's list index as text, or "-1" when the name is
                     ' not in the list for this mode.
-                    MegaGridEdit.ConfigureEditCell(secio, iRetVal, 5, Convert.ToString(GetCountryIndex(CountriesArray, thisRow.Country)))
-                ElseIf secio = 0 Then
-                    MegaGridEdit.ConfigureEditCell(secio, iRetVal, 5, Convert.ToString(GetCountryIndex(N_CountriesArray, thisRow.Country)))
+                    MegaGridEdit.ConfigureEditCell(sectionIndex, rowIndex, 5, Convert.ToString(GetCountryIndex(CountriesArray, thisRow.Country)))
+                ElseIf sectionIndex = 0 Then
+                    MegaGridEdit.ConfigureEditCell(sectionIndex, rowIndex, 5, Convert.ToString(GetCountryIndex(N_CountriesArray, thisRow.Country)))
                 Else
-                    MegaGridEdit.ConfigureEditCell(secio, iRetVal, 5, Convert.ToString(GetCountryIndex(E_CountriesArray, thisRow.Country)))
+                    MegaGridEdit.ConfigureEditCell(sectionIndex, rowIndex, 5, Convert.ToString(GetCountryIndex(E_CountriesArray, thisRow.Country)))
                 End If
 
-                MegaGridEdit.ConfigureEditCell(secio, iRetVal, 6, thisRow.NationalFlagImage)
-                MegaGridEdit.ConfigureEditCell(secio, iRetVal, 7, thisRow.IsNorthAmerica.ToUpper())
-                MegaGridEdit.ConfigureEditCell(secio, iRetVal, 8, thisRow.LastUpdatedDate)
+                MegaGridEdit.ConfigureEditCell(sectionIndex, rowIndex, 6, thisRow.NationalFlagImage)
+                MegaGridEdit.ConfigureEditCell(sectionIndex, rowIndex, 7, thisRow.IsNorthAmerica.ToUpper())
+                MegaGridEdit.ConfigureEditCell(sectionIndex, rowIndex, 8, thisRow.LastUpdatedDate)
 
                 If chkAllowSections.Checked Then
                     If thisRow.IsNorthAmerica.CompareTo("YES") = 0 Then
@@ -394,9 +394,9 @@ Public Class EditModeForm
             sFullStr = ""
             objAList = objEEGR.CellsList
 
-            Dim iVal As Integer = objAList.Count
+            Dim iCount As Integer = objAList.Count
 
-            For i As Integer = 0 To iVal - 1
+            For i As Integer = 0 To iCount - 1
 
                 Dim eegc As NET.MegaGrid.EArgs.EventEditGridCell
 
@@ -482,10 +482,10 @@ Public Class EditModeForm
 
         Dim objAList = objEEGR.CellsList
 
-        Dim iVal As Integer = objAList.Count
+        Dim iCount As Integer = objAList.Count
         Dim i As Integer
         Dim sRetStr As String
-        For i = 0 To iVal - 1
+        For i = 0 To iCount - 1
 
             Dim eegc As NET.MegaGrid.EArgs.EventEditGridCell
 
@@ -538,7 +538,7 @@ Public Class EditModeForm
     Private Function AddRow(ByVal objEEGR As EventEditGridRow) As Boolean
 
         Dim objAList As ArrayList
-        Dim iVal As Integer
+        Dim iCount As Integer
         Dim i As Integer
 
         ' determine wheter a new row is added from NoSection area or section area
@@ -548,11 +548,11 @@ Public Class EditModeForm
 
 
         objAList = objEEGR.CellsList
-        iVal = objAList.Count
+        iCount = objAList.Count
 
         ' assign ID = (MaxID + 1) for this row
 
-        For i = 0 To iVal - 1
+        For i = 0 To iCount - 1
             Dim eegc As NET.MegaGrid.EArgs.EventEditGridCell
 
             eegc = objAList(i)
@@ -683,9 +683,8 @@ Public Class EditModeForm
 
             ' Tags are unique within a load, so the first match is the row.
             If (row.Tag = Tag) Then
-                Dim theRow As EditRow = row
                 RowPos = i
-                Return theRow
+                Return row
             End If
         Next i
 
@@ -734,39 +733,37 @@ Public Class EditModeForm
         Dim q As Integer
 
         For q = 0 To editRows.Count - 1
-            Dim lines As String
+            Dim sLine As String
             Dim thisRow As EditRow
 
             thisRow = editRows(q)
 
-            lines = Convert.ToString(thisRow.ID)
+            sLine = Convert.ToString(thisRow.ID)
 
-            lines += "|" + thisRow.Latitude
-            lines += "|" + thisRow.Longitude
-            lines += "|" + RemoveBars(thisRow.City)
-            lines += "|" + RemoveBars(thisRow.ProvState)
+            sLine += "|" + thisRow.Latitude
+            sLine += "|" + thisRow.Longitude
+            sLine += "|" + RemoveBars(thisRow.City)
+            sLine += "|" + RemoveBars(thisRow.ProvState)
 
-            lines += "|" + Convert.ToString(thisRow.Country)
+            sLine += "|" + thisRow.Country
             Try
                 ' store the flag image as a relative path
                 Dim lpString As New StringBuilder(256)
-                Dim SRootFolder As String
-                SRootFolder = sLocDir
                 ' 16 and 128 are the Win32 directory and normal-file attributes, so the path is
                 ' made relative to sLocDir as a folder. When no relative path can be made, or on
                 ' an exception, the stored path is kept as it is.
-                If PathRelativePathTo(lpString, SRootFolder, 16, thisRow.NationalFlagImage, 128) Then
-                    lines += "|" + lpString.ToString()
+                If PathRelativePathTo(lpString, sLocDir, 16, thisRow.NationalFlagImage, 128) Then
+                    sLine += "|" + lpString.ToString()
                 Else
-                    lines += "|" + thisRow.NationalFlagImage
+                    sLine += "|" + thisRow.NationalFlagImage
                 End If
             Catch ex As Exception
-                lines += "|" + thisRow.NationalFlagImage
+                sLine += "|" + thisRow.NationalFlagImage
             End Try
-            lines += "|" + thisRow.IsNorthAmerica
-            lines += "|" + thisRow.LastUpdatedDate + Environment.NewLine
+            sLine += "|" + thisRow.IsNorthAmerica
+            sLine += "|" + thisRow.LastUpdatedDate + Environment.NewLine
 
-            sLines += lines
+            sLines += sLine
 
         Next q
 
@@ -810,8 +807,8 @@ Public Class EditModeForm
     Private Sub MegaGridEdit_MGEditChangeRows(ByVal s As Object, ByVal e As NET.MegaGrid.EArgs.EditChangeRowsEventArgs) Handles MegaGridEdit.MGEditChangeRows
         ' This event is fired when one of more rows are added, updated or deleted in edit mode.
 
-        Dim MessageForNonSection As String = ""
-        Dim MessageForSection As String = ""
+        Dim MessageWithoutTag As String = ""
+        Dim MessageWithTag As String = ""
         Dim sErrRet As String
         Dim i As Integer
 
@@ -820,8 +817,8 @@ Public Class EditModeForm
 
             'Get a row object.
             Dim EvRow As EventEditGridRow = e.RowsList(i)
-            MessageForNonSection = "Row with index " + Convert.ToString(EvRow.RowIndex)
-            MessageForSection = "Row with index " + Convert.ToString(EvRow.RowIndex) + " and tag " + Convert.ToString(EvRow.Tag)
+            MessageWithoutTag = "Row with index " + Convert.ToString(EvRow.RowIndex)
+            MessageWithTag = "Row with index " + Convert.ToString(EvRow.RowIndex) + " and tag " + Convert.ToString(EvRow.Tag)
 
             ' Take care of update event or insert new row event
             If EvRow.Flag = 1 Or EvRow.Flag = 2 Then
@@ -834,9 +831,9 @@ Public Class EditModeForm
                 If sErrRet <> "" Then 'Error found!
                     EvRow.Success = False
                     If EvRow.Flag = 1 Then
-                        EvRow.Message = MessageForNonSection + " - " + sErrRet
+                        EvRow.Message = MessageWithoutTag + " - " + sErrRet
                     Else
-                        EvRow.Message = MessageForSection + " - " + sErrRet
+                        EvRow.Message = MessageWithTag + " - " + sErrRet
                     End If
                 Else
                     'Flag = 2 -> Update Row
@@ -848,7 +845,7 @@ Public Class EditModeForm
                         ' update event
                         If Not UpdateRow(EvRow) Then
                             EvRow.Success = False
-                            EvRow.Message = MessageForSection + " - Can't update a row due to invalid row tag"
+                            EvRow.Message = MessageWithTag + " - Can't update a row due to invalid row tag"
                         Else
                             EvRow.Success = True
                         End If
@@ -859,7 +856,7 @@ Public Class EditModeForm
                 'Flag = -1 -> Delete Row
                 If Not DeleteRow(EvRow) Then
                     EvRow.Success = False
-                    EvRow.Message = MessageForSection + " - Can't delete a row due to invalid row tag"
+                    EvRow.Message = MessageWithTag + " - Can't delete a row due to invalid row tag"
                 Else
                     EvRow.Success = True
                 End If
