@@ -226,15 +226,15 @@ namespace Demo
             //Configure combo boxes for Country column.
             if (chkAllowSections.Checked)
             {                
-                ArrayList TList = new ArrayList(); //North American countries
-                TList.AddRange(N_CountriesArray);
+                ArrayList N_List = new ArrayList(); //North American countries
+                N_List.AddRange(N_CountriesArray);
                 // With sections, each section's Country combo holds only its own countries, so a
                 // stored combo index means different countries per section.
-                MegaGridCtrl.ConfigureCellComboBox(0, 5, TList);
+                MegaGridCtrl.ConfigureCellComboBox(0, 5, N_List);
 
-                ArrayList TList2 = new ArrayList(); //European countries
-                TList2.AddRange(E_CountriesArray);
-                MegaGridCtrl.ConfigureCellComboBox(1, 5, TList2);
+                ArrayList E_List = new ArrayList(); //European countries
+                E_List.AddRange(E_CountriesArray);
+                MegaGridCtrl.ConfigureCellComboBox(1, 5, E_List);
             }
             else
             {
@@ -260,7 +260,7 @@ namespace Demo
                 //Fill the grid with all records from the table on the RowsArr array.
                 int iRowInNAList = 0;
                 int iRowInEAList = 0;
-                int iRowPos = 0;
+                int iSectionIndex = 0;
                 int iPos = 0;
 
                 //Fill the grid.
@@ -275,45 +275,45 @@ namespace Demo
                             // on. Their order matches the row positions in each section, which
                             // SearchRow, AddRow and SaveRows rely on.
                             N_rowsArr.Add(editRow);
-                            iRowPos = 0;
+                            iSectionIndex = 0;
                             iPos = iRowInNAList;
                         }
                         else
                         {
                             E_rowsArr.Add(editRow);
-                            iRowPos = 1;
+                            iSectionIndex = 1;
                             iPos = iRowInEAList;
                         }
                     }
                     else
                     {
-                        iRowPos = -1;
+                        iSectionIndex = -1;
                         iPos = iRowInTable;
                     }
 
                     //Configure row's Tag
-                    MegaGridCtrl.ConfigureEditRow(iRowPos, iPos, editRow.Tag);
+                    MegaGridCtrl.ConfigureEditRow(iSectionIndex, iPos, editRow.Tag);
                     
                     //Configure row's cells
-                    MegaGridCtrl.ConfigureEditCell(iRowPos, iPos, 0, Convert.ToString(editRow.ID));
-                    MegaGridCtrl.ConfigureEditCell(iRowPos, iPos, 1, editRow.Latitude);
-                    MegaGridCtrl.ConfigureEditCell(iRowPos, iPos, 2, editRow.Longitude);
-                    MegaGridCtrl.ConfigureEditCell(iRowPos, iPos, 3, editRow.City);
-                    MegaGridCtrl.ConfigureEditCell(iRowPos, iPos, 4, editRow.ProvState);
+                    MegaGridCtrl.ConfigureEditCell(iSectionIndex, iPos, 0, Convert.ToString(editRow.ID));
+                    MegaGridCtrl.ConfigureEditCell(iSectionIndex, iPos, 1, editRow.Latitude);
+                    MegaGridCtrl.ConfigureEditCell(iSectionIndex, iPos, 2, editRow.Longitude);
+                    MegaGridCtrl.ConfigureEditCell(iSectionIndex, iPos, 3, editRow.City);
+                    MegaGridCtrl.ConfigureEditCell(iSectionIndex, iPos, 4, editRow.ProvState);
                     // The Country cell holds the index into the list shown by that row's combo,
                     // and holds -1 when the country is not in that list.
-                    if (iRowPos == -1)
-                        MegaGridCtrl.ConfigureEditCell(iRowPos, iPos, 5, Convert.ToString(GetCountryIndex(CountriesArray, editRow.Country)));
-                    else if (iRowPos == 0)
-                        MegaGridCtrl.ConfigureEditCell(iRowPos, iPos, 5, Convert.ToString(GetCountryIndex(N_CountriesArray, editRow.Country)));
+                    if (iSectionIndex == -1)
+                        MegaGridCtrl.ConfigureEditCell(iSectionIndex, iPos, 5, Convert.ToString(GetCountryIndex(CountriesArray, editRow.Country)));
+                    else if (iSectionIndex == 0)
+                        MegaGridCtrl.ConfigureEditCell(iSectionIndex, iPos, 5, Convert.ToString(GetCountryIndex(N_CountriesArray, editRow.Country)));
                     else
-                        MegaGridCtrl.ConfigureEditCell(iRowPos, iPos, 5, Convert.ToString(GetCountryIndex(E_CountriesArray, editRow.Country)));
+                        MegaGridCtrl.ConfigureEditCell(iSectionIndex, iPos, 5, Convert.ToString(GetCountryIndex(E_CountriesArray, editRow.Country)));
 
-                    MegaGridCtrl.ConfigureEditCell(iRowPos, iPos, 6, editRow.NationalFlagImage);
+                    MegaGridCtrl.ConfigureEditCell(iSectionIndex, iPos, 6, editRow.NationalFlagImage);
                     // Only the displayed value is upper-cased; the stored IsNorthAmerica keeps its
                     // file spelling.
-                    MegaGridCtrl.ConfigureEditCell(iRowPos, iPos, 7, editRow.IsNorthAmerica.ToUpper());
-                    MegaGridCtrl.ConfigureEditCell(iRowPos, iPos, 8, editRow.LastUpdatedDate);
+                    MegaGridCtrl.ConfigureEditCell(iSectionIndex, iPos, 7, editRow.IsNorthAmerica.ToUpper());
+                    MegaGridCtrl.ConfigureEditCell(iSectionIndex, iPos, 8, editRow.LastUpdatedDate);
 
                     // Each section keeps its own running position so rows land at 0, 1, 2...
                     // within their section.
@@ -540,11 +540,10 @@ namespace Demo
                 try
                 {
                     StringBuilder sPath = new StringBuilder(256);
-                    String sLocalDir = sLocDir;
                     // The arguments 16 and 128 are the Win32 directory and normal-file attributes,
                     // so the flag path is stored relative to the base directory. When no relative
                     // path can be made, the stored path is kept as it is.
-                    if (PathRelativePathTo(sPath, sLocalDir, 16, editRow.NationalFlagImage, 128))
+                    if (PathRelativePathTo(sPath, sLocDir, 16, editRow.NationalFlagImage, 128))
                         sCompStr = sCompStr + "|" + sPath;
                     else
                         sCompStr = sCompStr + "|" + editRow.NationalFlagImage;
@@ -590,17 +589,17 @@ namespace Demo
         EditRow SearchRowInList(ArrayList editRows, Object Tag, ref int RowPos)
         {
             int iCount = editRows.Count;
-            int iPoss = 0;            
-            while (iPoss <= iCount - 1)
+            int iPos = 0;            
+            while (iPos <= iCount - 1)
             {
-                EditRow editRow = (EditRow)editRows[iPoss];
+                EditRow editRow = (EditRow)editRows[iPos];
                 // The event Tag is an Object, so both tags are compared as strings.
                 if (Convert.ToString(editRow.Tag) == Convert.ToString(Tag))
                 {
-                    RowPos = iPoss;
+                    RowPos = iPos;
                     return editRow;
                 }
-                iPoss = iPoss + 1;
+                iPos = iPos + 1;
             }
             // A RowPos of -1 tells the caller the tag was not found.
             RowPos = -1;
@@ -776,8 +775,8 @@ namespace Demo
         {
             int RowNum = e.RowsList.Count;
 
-            String sFlagRow;
-            String sFlagRow2;
+            String sMessageWithoutTag;
+            String sMessageWithTag;
             String sErrorMsg;
 
             int iPos = 0;
@@ -785,10 +784,10 @@ namespace Demo
             {
                 EventEditGridRow objEEGR = (EventEditGridRow)e.RowsList[iPos];
 
-                //The sFlagRow and sFlagRow2 objects below are here to allow for a very friendly message in the
+                //The sMessageWithoutTag and sMessageWithTag objects below are here to allow for a very friendly message in the
                 //case the user atempted an action that caused a fail.
-                sFlagRow = "Row with index " + Convert.ToString(objEEGR.RowIndex);                
-                sFlagRow2 = "Row with index " + Convert.ToString(objEEGR.RowIndex) + " and tag " + Convert.ToString(objEEGR.Tag);
+                sMessageWithoutTag = "Row with index " + Convert.ToString(objEEGR.RowIndex);                
+                sMessageWithTag = "Row with index " + Convert.ToString(objEEGR.RowIndex) + " and tag " + Convert.ToString(objEEGR.Tag);
                 
                 //Flag 1 = added new row, 2 = updated row
                 if (objEEGR.Flag == 1 ||
@@ -801,9 +800,9 @@ namespace Demo
                         // which row failed and why.
                         objEEGR.Success = false;
                         if (objEEGR.Flag == 1)
-                            objEEGR.Message = sFlagRow + " - " + sErrorMsg;
+                            objEEGR.Message = sMessageWithoutTag + " - " + sErrorMsg;
                         else
-                            objEEGR.Message = sFlagRow2 + " - " + sErrorMsg;
+                            objEEGR.Message = sMessageWithTag + " - " + sErrorMsg;
                     }
                     else
                     {
@@ -817,7 +816,7 @@ namespace Demo
                             if(!UpdateRow(objEEGR))
                             {
                                 objEEGR.Success = false;
-                                objEEGR.Message = sFlagRow2 + " - " + "Can't update current row due to invalid row tag";
+                                objEEGR.Message = sMessageWithTag + " - " + "Can't update current row due to invalid row tag";
                             }
                             else
                             {
@@ -831,7 +830,7 @@ namespace Demo
                     if (!DeleteRow(objEEGR))
                     {
                         objEEGR.Success = false;
-                        objEEGR.Message = sFlagRow2 + " - " + "Can't delete current row due to invalid row tag";
+                        objEEGR.Message = sMessageWithTag + " - " + "Can't delete current row due to invalid row tag";
                     }
                     else
                     {
